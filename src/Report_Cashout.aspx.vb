@@ -119,6 +119,7 @@ Public Class CashOut_Report_CashOut
 
     Protected Sub DdlCashType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DdlCashType.SelectedIndexChanged
         Call Search_DeptCash(CInt(DdlCashType.SelectedValue))
+        Call Search_Cash(-1, CInt(DdlCashType.SelectedValue))
     End Sub
 
     Protected Sub DdlCashDept_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DdlCashDept.SelectedIndexChanged

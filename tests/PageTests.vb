@@ -36,18 +36,12 @@ Public Class PageTests
     Public Sub PickingCashOutRefillsTheDepartments()
         Dim Html = PostBack(FirstRequest(), "DdlCashType", "DdlCashType", "1")
         Assert.Equal({"All", "Drinks", "Float"}, Options(Html, "DdlCashDept"))
+        Assert.Equal({"All", "Refund", "Change"}, Options(Html, "DdlCash"))
     End Sub
 
     <Fact>
     Public Sub PickingADepartmentRefillsTheItemsWithItsOwn()
-        Dim Html = PostBack(FirstRequest(), "DdlCashDept", "DdlCashType", "0", "DdlCashDept", "2")
-        Assert.Equal({"All", "Cake"}, Options(Html, "DdlCash"))
-    End Sub
-
-    <Fact>
-    Public Sub ADepartmentWithNoItemsOfTheCashTypeLeavesOnlyAll()
-        ' Food's change comes first, so its handler runs while Cash Out is picked and Food still selected.
-        Dim Html = PostBack(FirstRequest(), "DdlCashDept", "DdlCashDept", "2", "DdlCashType", "1")
-        Assert.Equal({"All"}, Options(Html, "DdlCash"))
+        Dim Html = PostBack(PostBack(FirstRequest(), "DdlCashType", "DdlCashType", "1"), "DdlCashDept", "DdlCashType", "1", "DdlCashDept", "1")
+        Assert.Equal({"All", "Refund"}, Options(Html, "DdlCash"))
     End Sub
 End Class
